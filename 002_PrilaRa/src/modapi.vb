@@ -31,4 +31,28 @@ Module modapi
 
         Return fsname.ToString
     End Function
+
+    Private Declare Auto Function ExtractIconEx Lib "shell32.dll" (ByVal lpszFile As String, ByVal nIconIndex As Integer, ByRef phiconLarge As IntPtr, ByRef phiconSmall As IntPtr, ByVal nIcons As Integer) As Integer
+
+    ''' <summary>
+    ''' The icon Windows shows for files of an extension such as ".txt": the DefaultIcon of the
+    ''' extension's file type, as "path,index", scaled to 16x16 like ExtractIcon. Nothing when the
+    ''' extension has no registered icon or the icon can't be read.
+    ''' </summary>
+    Public Function AssocIcon(ByVal ext As String) As Bitmap
+        Try
+            Dim fileType As String = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(ext).GetValue("")
+            Dim iconPath As String = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(fileType & "\DefaultIcon").GetValue("")
+            Dim index As Integer = 0
+            If InStrRev(iconPath, ",") > 0 Then
+                index = Val(Mid(iconPath, InStrRev(iconPath, ",") + 1))
+                iconPath = Left(iconPath, InStrRev(iconPath, ",") - 1)
+            End If
+            Dim large, small As IntPtr
+            If ExtractIconEx(Environment.ExpandEnvironmentVariables(iconPath.Trim(""""c)), index, large, small, 1) = 0 Then Return Nothing
+            Return Icon.FromHandle(small).ToBitmap.GetThumbnailImage(16, 16, Nothing, IntPtr.Zero)
+        Catch
+            Return Nothing
+        End Try
+    End Function
 End Module

@@ -2,6 +2,14 @@ namespace ConsoleApplication1.My
 {
     [global::System.CodeDom.Compiler.GeneratedCodeAttribute("MyTemplate", "10.0.0.0")]
     [global::System.ComponentModel.EditorBrowsableAttribute(global::System.ComponentModel.EditorBrowsableState.Never)]
+    internal class MyApplication : global::Microsoft.VisualBasic.ApplicationServices.ConsoleApplicationBase
+    {
+    }
+}
+namespace ConsoleApplication1.My
+{
+    [global::System.CodeDom.Compiler.GeneratedCodeAttribute("MyTemplate", "10.0.0.0")]
+    [global::System.ComponentModel.EditorBrowsableAttribute(global::System.ComponentModel.EditorBrowsableState.Never)]
     internal class MyComputer : global::Microsoft.VisualBasic.Devices.Computer
     {
         [global::System.Diagnostics.DebuggerHiddenAttribute()]
