@@ -117,7 +117,7 @@ Public Class frmoption
 
     End Sub
 
-    Private Sub chkdisable_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkdisable_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkdisable.CheckedChanged
         Dim oldStatus As Boolean = chkdisable.Checked
         If IsAdmin() = True Then
             EnableUSB(Not chkdisable.Checked)
@@ -127,7 +127,7 @@ Public Class frmoption
         End If
     End Sub
 
-    Private Sub chkreadonly_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkreadonly_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkreadonly.CheckedChanged
         Dim oldStatus As Boolean = chkreadonly.Checked
         If IsAdmin() = True Then
             ReadOnlyUSB(chkreadonly.Checked)

@@ -322,7 +322,7 @@ Module modMain
     ''' </summary>
     Function GetExtension(ByVal path As String) As String
         Dim file As IO.FileInfo = My.Computer.FileSystem.GetFileInfo(path)
-        Return Replace(file.Extension, ".", "").ToLower
+        Return file.Extension.Replace(".", "").ToLower
     End Function
     ''' <summary>
     ''' By default, "foo.exe" becomes "foo.xxx", since Left("foo.exe", 7 - 3) keeps "foo." before
@@ -986,8 +986,8 @@ a:
             Try
                 iAp(0) = Val(a.GetValue("NoDriveAutoRun", ""))
                 iAp(1) = Val(a.GetValue("NoDriveTypeAutoRun", ""))
-                iAp(2) = Val(a.GetValue("NoDriveAutoRun", ""))
-                iAp(3) = Val(a.GetValue("NoDriveTypeAutoRun", ""))
+                iAp(2) = Val(b.GetValue("NoDriveAutoRun", ""))
+                iAp(3) = Val(b.GetValue("NoDriveTypeAutoRun", ""))
                 If iAp(0) <> 0 Or iAp(1) <> 0 Or iAp(2) <> 0 Or iAp(3) <> 0 Then
                     Return False
                 Else
