@@ -11,6 +11,9 @@ Public Class frmmain
         jLog("SecuraShade is Shutting Down...", False)
         jLog("*******Session End********", False)
         jLog(" ", False)
+        ' Mono's NotifyIcon ignores the container it is given, and its hidden window would keep the
+        ' program running once this form is gone.
+        Tray.Dispose()
     End Sub
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.Visible = False
