@@ -13,8 +13,8 @@ Public Class ini
             If line.StartsWith("[") And line.EndsWith("]") Then
                 section = line.Substring(1, line.Length - 2).Trim
             ElseIf InStr(line, "=") > 1 And Not line.StartsWith(";") Then
-                Dim key As String = section & "|" & Left(line, InStr(line, "=") - 1).Trim
-                If Not values.ContainsKey(key) Then values.Add(key, Mid(line, InStr(line, "=") + 1).Trim)
+                Dim pair() As String = Split(line, "=", 2)
+                If Not values.ContainsKey(section & "|" & pair(0).Trim) Then values.Add(section & "|" & pair(0).Trim, pair(1).Trim)
             End If
         Next
     End Sub

@@ -33,10 +33,11 @@ namespace Startupmanager
             file = "";
             arguments = "";
             value = value.Trim();
-            if (!value.StartsWith("\"") || value.IndexOf('"', 1) < 0)
+            int end = value.StartsWith("\"") ? value.IndexOf('"', 1) : -1;
+            if (end < 0)
                 return false;
-            file = value.Substring(1, value.IndexOf('"', 1) - 1);
-            arguments = value.Substring(value.IndexOf('"', 1) + 1).Trim();
+            file = value.Substring(1, end - 1);
+            arguments = value.Substring(end + 1).Trim();
             return true;
         }
 
