@@ -133,8 +133,9 @@ Module modMain
         End With
     End Function
     Function WinDrive() As String
-        ' Root of the system volume in lower case; for example, "C:\Windows\system32" gives "c:\".
-        Return System.Environment.SystemDirectory.Substring(0, 3).ToLower
+        ' Root of the system volume in lower case; for example, "C:\Windows\system32" gives "c:\", and
+        ' no system directory gives "".
+        Return Left(System.Environment.SystemDirectory, 3).ToLower
     End Function
     Private Function GetPrevInstance() As Boolean
         ' The current process is included in the count, so more than one means another process

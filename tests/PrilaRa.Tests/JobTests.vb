@@ -129,7 +129,7 @@ Public Class JobTests
             Assert.True(options.chkimmune.Checked)
             Assert.Equal("7 minute(s)", options.lblmin.Text)
             Assert.Equal(3, options.tbfilesize.Value)
-            Assert.False(options.chkdisable.Checked)
+            Assert.Equal(Not MassStorageEnabled(), options.chkdisable.Checked)
             options.cmdcancel.PerformClick()
         Finally
             PrilaRa.My.Settings.Reset()
@@ -152,20 +152,27 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub UsbMassStorageIsDisabledAndWriteProtectedInTheRegistry()
+    Public Sub UsbMassStorageBoxesDisableAndWriteProtectItInTheRegistry()
+        Dim options As frmoption = PrilaRa.My.Forms.frmoption
+        Dim usbstor As String = "HKEY_LOCAL_MACHINE\System\CurrentControlSet\Services\USBSTOR"
+        Dim policies As String = "HKEY_LOCAL_MACHINE\System\CurrentControlSet\Control\StorageDevicePolicies"
+        ' The program's start gives the thread the user's Windows principal, which IsAdmin asks;
+        ' without it, each box would open its "Please login as administrator..." message and wait.
+        Assert.NotNull(PrilaRa.My.Application)
+        Assert.True(IsAdmin(), "stubs/Administrators.sh makes the user an administrator")
+        options.Show()
         Try
-            EnableUSB(False)
-            Assert.Equal(4, Registry.LocalMachine.OpenSubKey("System\CurrentControlSet\Services\USBSTOR").GetValue("Start"))
-            Assert.False(MassStorageEnabled())
-            ReadOnlyUSB(True)
-            Assert.Equal(1, Registry.LocalMachine.OpenSubKey("System\CurrentControlSet\Control\StorageDevicePolicies").GetValue("WriteProtect"))
-            Assert.True(MassStorageReadOnly())
+            options.chkdisable.Checked = True
+            Assert.Equal(4, Registry.GetValue(usbstor, "Start", Nothing))
+            options.chkreadonly.Checked = True
+            Assert.Equal(1, Registry.GetValue(policies, "WriteProtect", Nothing))
         Finally
-            EnableUSB(True)
-            ReadOnlyUSB(False)
+            options.chkdisable.Checked = False
+            options.chkreadonly.Checked = False
+            options.cmdcancel.PerformClick()
         End Try
-        Assert.Equal(3, Registry.LocalMachine.OpenSubKey("System\CurrentControlSet\Services\USBSTOR").GetValue("Start"))
-        Assert.False(MassStorageReadOnly())
+        Assert.Equal(3, Registry.GetValue(usbstor, "Start", Nothing))
+        Assert.Equal(0, Registry.GetValue(policies, "WriteProtect", Nothing))
     End Sub
 
     <Fact>

@@ -80,6 +80,11 @@ Public Class RuleTests
     <Fact>
     Public Sub AutoPlayIsOffWhenTheUserPolicyTurnsItOff()
         Dim user As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\policies\Explorer\", True)
+        ' An administrator's first start turns autoplay off in both hives: this starts from neither.
+        For Each hive As RegistryKey In {Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\policies\Explorer\", True), user}
+            hive.DeleteValue("NoDriveAutoRun", False)
+            hive.DeleteValue("NoDriveTypeAutoRun", False)
+        Next
         Assert.True(AutoPlay())
         user.SetValue("NoDriveAutoRun", &HFF)
         Try
