@@ -14,7 +14,8 @@ Public Class ini
                 section = line.Substring(1, line.Length - 2).Trim
             ElseIf InStr(line, "=") > 1 And Not line.StartsWith(";") Then
                 Dim pair() As String = Split(line, "=", 2)
-                If Not values.ContainsKey(section & "|" & pair(0).Trim) Then values.Add(section & "|" & pair(0).Trim, pair(1).Trim)
+                Dim name As String = section & "|" & pair(0).Trim
+                If Not values.ContainsKey(name) Then values.Add(name, pair(1).Trim)
             End If
         Next
     End Sub
