@@ -49,6 +49,8 @@ namespace ConsoleApplication1
             }
             catch (System.Exception ex)
             {
+                System.Console.Error.WriteLine(ex.Message);
+                System.Environment.ExitCode = 1;
             }
         }
     }

@@ -35,7 +35,7 @@ Canc:
             I = MsgBox("The SIG file has been modified." & vbCrLf & _
                     "Sunrise may not be able to De-Immunize it" & vbCrLf & _
                     "Do you still want to give a try?" & vbCrLf & _
-                    "Success isn't guranteed", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question)
+                    "Success isn't guranteed", MsgBoxStyle.YesNo + MsgBoxStyle.Critical)
             ' Answering No falls through to Canc and returns False.
             If I = vbYes Then Return DeleteImmunity(Dl)
         Else

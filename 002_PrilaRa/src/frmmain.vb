@@ -76,7 +76,7 @@ Public Class frmmain
     End Sub
 
     Private Sub QuitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles QuitToolStripMenuItem.Click
-        If (MsgBox("Are you sure do you want to quit?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.Critical, "Quit SecuraShade") = MsgBoxResult.Yes) Then
+        If (MsgBox("Are you sure do you want to quit?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Quit SecuraShade") = MsgBoxResult.Yes) Then
             Me.Close()
         End If
     End Sub
@@ -147,6 +147,7 @@ Public Class frmmain
         frmunhide.Show()
     End Sub
     Public Sub HandleCrash(ByVal s1 As ErrObject, ByVal ex1 As Exception)
+        Crashlog(s1, ex1)
         Me.Close()
     End Sub
     ''' <summary>
@@ -175,13 +176,14 @@ Public Class frmmain
 
     ''' <summary>
     ''' Timer1 ticks every 1000 ms, so cTick counts seconds and cMin is elapsed minutes. With
-    ''' SchedMinutes = 5, cleanup runs at tick 300 (300 / 60 = 5), then the count restarts. A
-    ''' SchedMinutes of 0 or less turns scheduling off.
+    ''' SchedMinutes = 5, cleanup runs at tick 300 (300 / 60 = 5), then the count restarts; lowered
+    ''' below the minutes already counted, it runs at the next tick. A SchedMinutes of 0 or less
+    ''' turns scheduling off.
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         cTick += 1
         cMin = cTick / 60
-        If cMin = My.Settings.SchedMinutes And My.Settings.SchedMinutes > 0 Then
+        If cMin >= My.Settings.SchedMinutes And My.Settings.SchedMinutes > 0 Then
             Console.WriteLine("Scheduled Memory Management Started")
             ManageMemory()
             cTick = 0

@@ -138,8 +138,7 @@ Public Class frmoption
     End Sub
 
     Private Sub cmdbrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdbrowse.Click
-        dlgbrowse.ShowDialog()
-        txtpath.Text = dlgbrowse.SelectedPath
+        If dlgbrowse.ShowDialog() = DialogResult.OK Then txtpath.Text = dlgbrowse.SelectedPath
 
     End Sub
 

@@ -55,8 +55,7 @@ Public Class frmunhide
     Private Sub tbbrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbbrowse.Click
         With FolderBrowserDialog1
             .Description = "Please select folder to scan"
-            .ShowDialog()
-            tbpath.Text = .SelectedPath
+            If .ShowDialog() = DialogResult.OK Then tbpath.Text = .SelectedPath
         End With
     End Sub
 

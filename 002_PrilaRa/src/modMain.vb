@@ -263,8 +263,9 @@ Module modMain
         frmmain.Tray.ShowBalloonTip(5000)
     End Sub
     ''' <summary>
-    ''' Only WM_DEVICECHANGE is handled. Arrivals are scanned only when protection is on and the
-    ''' device is a volume. The tray icon is refreshed after any device change to match cProtect.
+    ''' WM_DEVICECHANGE and the shell's autoplay cancel message are handled. Arrivals are scanned
+    ''' only when protection is on and the device is a volume. The tray icon is refreshed after any
+    ''' device change to match cProtect.
     ''' </summary>
     Sub DoAction(ByVal m As System.Windows.Forms.Message)
         Dim dev As DEV_BROADCAST_HDR
@@ -293,14 +294,14 @@ Module modMain
                 CheckPlugDevices()
                 If DevNotify = True Then MsgBalloon("A Device was Disconnected", "Notification")
             End If
-            If m.Msg = QueryCancelAutoPlay Then
-                jLog("Autorun Currently OFF")
-            End If
             If cProtect = True Then
                 frmmain.Tray.Icon = frmmain.Icon
             Else
                 frmmain.Tray.Icon = frmimmune.Icon
             End If
+        End If
+        If m.Msg = QueryCancelAutoPlay Then
+            jLog("Autorun Currently OFF")
         End If
     End Sub
     ''' <summary>
@@ -473,7 +474,7 @@ Module modMain
         Dosya2 = CreateObject("Shell32.FolderItem")
         ShellLinkObject = CreateObject("Shell32.ShellLinkObject")
         strfol = DOSYA
-        Folder = Shell.NameSpaceNameSpace(New IO.FileInfo(strfol).DirectoryName)
+        Folder = Shell.NameSpace(New IO.FileInfo(strfol).DirectoryName)
         Dosya2 = Folder.Items.Item(System.IO.Path.GetFileName(strfol))
         ShellLinkObject = Dosya2.GetLink
         FollowPath = ShellLinkObject.Path.ToString
@@ -544,11 +545,13 @@ a:
         With xDrive
             Dim i As Integer, c As Long = xDrive.Count
             Try
-                For i = 1 To c
-                    If Not My.Computer.FileSystem.DirectoryExists(.Item(i).ToString) Then
-                        UnlockFile(.Item(i).ToString, CharIndex(sLeft(.Item(i).ToString, 1)))
+                ' From the last entry back, as UnlockFile removes the entry it releases.
+                For i = c To 1 Step -1
+                    Dim drv As String = .Item(i).ToString
+                    If Not My.Computer.FileSystem.DirectoryExists(drv) Then
+                        UnlockFile(drv, CharIndex(sLeft(drv, 1)))
                         Try
-                            UnlockBinFile(.Item(i).ToString, CharIndex(sLeft(.Item(i).ToString, 1)))
+                            UnlockBinFile(drv, CharIndex(sLeft(drv, 1)))
                         Catch ex As Exception
                         End Try
                     End If
@@ -996,6 +999,9 @@ a:
                 End If
             Catch
                 Return False
+            Finally
+                a.Close()
+                b.Close()
             End Try
         Catch
             Return False
@@ -1133,7 +1139,7 @@ a:
     ''' missing key gives False.
     ''' </summary>
     Public Function MassStorageReadOnly() As Boolean
-        RegKey2 = Registry.LocalMachine.OpenSubKey(ReadAndWriteRegPath, True)
+        RegKey2 = Registry.LocalMachine.OpenSubKey(ReadAndWriteRegPath, False)
 
         Try
             tvalue = CInt(RegKey2.GetValue("WriteProtect"))
@@ -1191,7 +1197,14 @@ a:
         End Try
 
     End Sub
+    ''' <summary>
+    ''' The error goes to the console and is added to Crash.log in CrashPath; a failing write is
+    ''' skipped.
+    ''' </summary>
     Sub Crashlog(ByVal d As Microsoft.VisualBasic.ErrObject, ByVal e As System.Exception)
+        On Error Resume Next
+        jLog("Error Occured: " & e.Message, True)
+        My.Computer.FileSystem.WriteAllText(My.Settings.CrashPath & "\Crash.log", Now & " " & e.ToString & vbNewLine, True)
     End Sub
     Function IsOptical(ByVal drv As String) As Boolean
         With My.Computer.FileSystem.GetDriveInfo(drv)
@@ -1394,7 +1407,7 @@ a:
         If IsURL(trgt) = True Then Exit Sub
         If ValidPath(trgt) = True Then
             If IsExecutable(trgt) = True Then
-                If FileExcepted(GetFileName(iPath)) = False Then iFiles.Add(iPath)
+                If FileExcepted(iPath) = False Then iFiles.Add(iPath)
             Else
                 If HiddenData(trgt) Then
                     iFiles.Add(iPath)

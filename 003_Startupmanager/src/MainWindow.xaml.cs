@@ -125,7 +125,7 @@ namespace Startupmanager
                 try
                 {
 
-                    System.Drawing.Icon sysicon = System.Drawing.Icon.ExtractAssociatedIcon(fileName);
+                    using (System.Drawing.Icon sysicon = System.Drawing.Icon.ExtractAssociatedIcon(fileName))
                     // An empty Int32Rect takes the whole icon.
                     return Imaging.CreateBitmapSourceFromHIcon(
                             sysicon.Handle,
@@ -139,7 +139,7 @@ namespace Startupmanager
 
                 catch
                 {
-                    System.Drawing.Icon sysicon = System.Drawing.Icon.ExtractAssociatedIcon(@"C:\Windows\system32\msiexec.exe");
+                    using (System.Drawing.Icon sysicon = System.Drawing.Icon.ExtractAssociatedIcon(@"C:\Windows\system32\msiexec.exe"))
                     return Imaging.CreateBitmapSourceFromHIcon(
                             sysicon.Handle,
                             new Int32Rect(),
@@ -203,6 +203,7 @@ namespace Startupmanager
                 }
 
             }
+            rk.Close();
             RegistryKey rk1 = Registry.CurrentUser.OpenSubKey(runKey1, true);
             names = rk1.GetValueNames();
             for (int i = 0; i < names.Length; i++)
@@ -234,6 +235,7 @@ namespace Startupmanager
                 }
 
             }
+            rk1.Close();
             // HKLM entries are added after both HKCU keys. The list order is HKCU Run, HKCU
             // RunOnce, HKLM Run, HKLM RunOnce, the per-user folder, then the common folder.
             RegistryKey rk2 = Registry.LocalMachine.OpenSubKey(runKey, true);
@@ -268,6 +270,7 @@ namespace Startupmanager
                         total.Text = "Total Programs: " + dt.Rows.Count;
                 }
             }
+            rk2.Close();
             RegistryKey rk3 = Registry.LocalMachine.OpenSubKey(runKey1, true);
             names = rk3.GetValueNames();
             for (int i = 0; i < names.Length; i++)
@@ -300,6 +303,7 @@ namespace Startupmanager
                         total.Text = "Total Programs: " + dt.Rows.Count;
                 }
             }
+            rk3.Close();
 
             AddStartupFolder(Utils.GetSpecialFolderPath(Utils.CSIDL.CSIDL_STARTUP));
             AddStartupFolder(Utils.GetSpecialFolderPath(Utils.CSIDL.CSIDL_COMMON_STARTUP));
@@ -436,14 +440,16 @@ namespace Startupmanager
                 where (order.Field<string>("Name").StartsWith(serch.Text.Trim(), StringComparison.OrdinalIgnoreCase))
                 select order;
 
-                // CopyToDataTable throws on an empty sequence. The empty catch then leaves the
-                // previous list and total on screen when nothing matches.
-                DataTable dt1 = results.CopyToDataTable<DataRow>();
+                // CopyToDataTable throws on an empty sequence, so no match shows an empty copy of
+                // the table.
+                DataTable dt1 = results.Any() ? results.CopyToDataTable<DataRow>() : dt.Clone();
 
                 listViewProgs1.DataContext = dt1;
                 listViewProgs1.ItemsSource = dt1.DefaultView;
                 if (dt1.Rows.Count > 0)
                     total.Text = "Total Programs: " + dt1.Rows.Count;
+                else
+                    total.Text = "Total Programs: 0";
             }
             catch { }
         }
@@ -494,7 +500,8 @@ namespace Startupmanager
             RegistryKey rk1;
             RegistryKey rk3;
             RegistryKey rk4 = Registry.CurrentUser.OpenSubKey(runKey);
-
+            rk.Close();
+            rk4.Close();
 
             if (listViewProgs1.SelectedItems.Count > 0)
             {
@@ -508,8 +515,8 @@ namespace Startupmanager
                     // with ".lnk", so that delete can hit.
                     s = dr.Row[1].ToString();
                     string path = dr.Row[2].ToString();
-                    // The keys are reopened writable for each selected item because a matching
-                    // loop closes its key after deleting.
+                    // The keys are reopened writable for each selected item because each loop
+                    // below closes its key.
                     rk = Registry.LocalMachine.OpenSubKey(runKey, true);
                     rk1 = Registry.LocalMachine.OpenSubKey(runKey1, true);
                     rk4 = Registry.CurrentUser.OpenSubKey(runKey, true);
@@ -533,9 +540,9 @@ namespace Startupmanager
                                 rk.DeleteSubKey(s);
                             }
                             catch { }
-                            rk.Close();
                         }
                     }
+                    rk.Close();
                     names = rk4.GetValueNames();
                     for (int j = 0; j < names.Length; j++)
                     {
@@ -553,9 +560,9 @@ namespace Startupmanager
                                 rk4.DeleteSubKey(s);
                             }
                             catch { }
-                            rk4.Close();
                         }
                     }
+                    rk4.Close();
 
 
                     names = rk1.GetValueNames();
@@ -575,9 +582,9 @@ namespace Startupmanager
                                 rk1.DeleteSubKey(s);
                             }
                             catch { }
-                            rk1.Close();
                         }
                     }
+                    rk1.Close();
 
                     names = rk3.GetValueNames();
                     for (int j = 0; j < names.Length; j++)
@@ -596,9 +603,9 @@ namespace Startupmanager
                                 rk3.DeleteSubKey(s);
                             }
                             catch { }
-                            rk3.Close();
                         }
                     }
+                    rk3.Close();
                     try
                     {
                         DeleteStartupFolderShortcuts(s);
@@ -682,7 +689,7 @@ namespace Startupmanager
             }
             catch (Exception ex)
             {
-                WPFMessageBox.MessageBox.ShowInformation("Please select a program to remove from startup!!","",false,MessageBoxOptions.None);
+                WPFMessageBox.MessageBox.ShowInformation(ex.Message,"",false,MessageBoxOptions.None);
             }
         }
     }

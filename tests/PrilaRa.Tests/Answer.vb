@@ -24,6 +24,25 @@ Module Answer
         Return message
     End Function
 
+    ''' <summary>
+    ''' Cancels the next dialog the code under test opens, as a user would.
+    ''' </summary>
+    Sub Cancelled(ByVal action As Action)
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms
+                                       If f.Modal Then
+                                           timer.Stop()
+                                           f.DialogResult = DialogResult.Cancel
+                                           Exit For
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+        action()
+        timer.Stop()
+    End Sub
+
     Function NewFolder() As String
         Dim dir As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(dir)

@@ -1,3 +1,4 @@
+Imports System.Reflection
 Imports Microsoft.Win32
 Imports PrilaRa
 
@@ -32,6 +33,23 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub StartErrorIsWrittenToTheCrashLog()
+        Dim dir As String = NewFolder()
+        PrilaRa.My.Settings.CrashPath = dir
+        Try
+            ' As the start hands on an error it catches.
+            Try
+                Throw New DirectoryNotFoundException("Could not find a part of the path")
+            Catch ex As Exception
+                PrilaRa.My.Forms.frmmain.HandleCrash(Err, ex)
+            End Try
+        Finally
+            PrilaRa.My.Settings.Reload()
+        End Try
+        Assert.Contains("System.IO.DirectoryNotFoundException: Could not find a part of the path", IO.File.ReadAllText(dir & "/Crash.log"))
+    End Sub
+
+    <Fact>
     Public Sub DeviceNotificationMenuTurnsRemovalBalloonsOn()
         Dim main As frmmain = PrilaRa.My.Forms.frmmain
         main.mnudev.PerformClick()
@@ -47,6 +65,8 @@ Public Class JobTests
         ' The lock is recorded under the path's first three characters, "/tm", which is no folder.
         Dim file As String = NewFolder() & "\autorun.inf"
         IO.File.WriteAllText(file, "[autorun]")
+        ' A drive that went before it is released in the same pass.
+        xDrive.Add("Q:\", "Q")
         Try
             LockFile(file, CharIndex(sLeft(file, 1)))
         Catch ex As IOException
@@ -101,6 +121,8 @@ Public Class JobTests
         unhide.tbscan.PerformClick()
         Assert.Equal("2 Items Found", unhide.tbstat.Text)
         Assert.Equal({dir & "/.folder", dir & "/.file"}, unhide.lvfiles.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+        Cancelled(Sub() unhide.tbbrowse.PerformClick())
+        Assert.Equal(dir, unhide.tbpath.Text)
         unhide.Close()
         ' Mono leaves a ToolStrip's text box to the finalizer, which runs once the display is gone.
         unhide.tbpath.Dispose()
@@ -110,17 +132,24 @@ Public Class JobTests
     Public Sub SettingsAreSavedByOkAndShownOnReopening()
         Dim options As frmoption = PrilaRa.My.Forms.frmoption
         Try
+            ' With the activity log on, its folder can be browsed for.
+            PrilaRa.My.Settings.LogData = True
+            ReadConfig()
             options.Show()
             options.optauto.Checked = True
             options.optdelete.Checked = True
             options.chkimmune.Checked = True
             options.trkmin.Value = 7
             options.tbfilesize.Value = 3
+            options.txtpath.Text = NewFolder()
+            Dim logPath As String = options.txtpath.Text
+            Cancelled(Sub() options.cmdbrowse.PerformClick())
             options.cmdok.PerformClick()
             Assert.True(options.IsDisposed)
             Assert.True(PrilaRa.My.Settings.AutoAction)
             Assert.Equal(1, PrilaRa.My.Settings.Action)
             Assert.Equal(7, PrilaRa.My.Settings.SchedMinutes)
+            Assert.Equal(logPath, PrilaRa.My.Settings.LogPath)
 
             options = PrilaRa.My.Forms.frmoption
             options.Show()
@@ -173,6 +202,35 @@ Public Class JobTests
         End Try
         Assert.Equal(3, Registry.GetValue(usbstor, "Start", Nothing))
         Assert.Equal(0, Registry.GetValue(policies, "WriteProtect", Nothing))
+    End Sub
+
+    <Fact>
+    Public Sub MemoryIsManagedEverySchedMinutesAndAtOnceWhenLoweredBelowTheCount()
+        Dim tick As MethodInfo = GetType(Timer).GetMethod("OnTick", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim timer As Timer = PrilaRa.My.Forms.frmmain.Timer1
+        Dim output As New StringWriter
+        Dim out As TextWriter = Console.Out
+        Console.SetOut(output)
+        Try
+            PrilaRa.My.Settings.SchedMinutes = 2
+            For i As Integer = 1 To 119
+                tick.Invoke(timer, {EventArgs.Empty})
+            Next
+            Assert.DoesNotContain("Scheduled Memory Management Started", output.ToString)
+            tick.Invoke(timer, {EventArgs.Empty})
+            Assert.Contains("Scheduled Memory Management Started", output.ToString)
+            output.GetStringBuilder.Clear()
+            For i As Integer = 1 To 90
+                tick.Invoke(timer, {EventArgs.Empty})
+            Next
+            ' One and a half minutes have passed when the schedule is lowered to one.
+            PrilaRa.My.Settings.SchedMinutes = 1
+            tick.Invoke(timer, {EventArgs.Empty})
+            Assert.Contains("Scheduled Memory Management Started", output.ToString)
+        Finally
+            Console.SetOut(out)
+            PrilaRa.My.Settings.Reload()
+        End Try
     End Sub
 
     <Fact>
