@@ -1,39 +1,43 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Answers the next message box the code under test opens, as a user would: presses its first
-''' button (OK or Yes) and gives back its message.
+''' Answers the next dialog the code under test opens, as a user would.
 ''' </summary>
 Module Answer
+    ''' <summary>
+    ''' Presses the first button (OK or Yes) of the next message box and gives back its message.
+    ''' </summary>
     Function MessageOf(ByVal action As Action) As String
         Dim message As String = Nothing
-        Dim timer As New Timer With {.Interval = 100}
-        AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms
-                                       If f.GetType.Name = "MessageBoxForm" Then
-                                           timer.Stop()
-                                           message = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
-                                           CType(f.GetType.GetField("buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Button())(0).PerformClick()
-                                           Exit For
-                                       End If
-                                   Next
-                               End Sub
-        timer.Start()
-        action()
-        timer.Stop()
+        Answering(Function(f)
+                      If f.GetType.Name <> "MessageBoxForm" Then Return False
+                      message = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+                      CType(f.GetType.GetField("buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Button())(0).PerformClick()
+                      Return True
+                  End Function, action)
         Return message
     End Function
 
     ''' <summary>
-    ''' Cancels the next dialog the code under test opens, as a user would.
+    ''' Cancels the next modal dialog.
     ''' </summary>
     Sub Cancelled(ByVal action As Action)
+        Answering(Function(f)
+                      If Not f.Modal Then Return False
+                      f.DialogResult = DialogResult.Cancel
+                      Return True
+                  End Function, action)
+    End Sub
+
+    ''' <summary>
+    ''' Runs the action while a timer offers each open form to answer until it takes one.
+    ''' </summary>
+    Private Sub Answering(ByVal answer As Func(Of Form, Boolean), ByVal action As Action)
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms
-                                       If f.Modal Then
+                                       If answer(f) Then
                                            timer.Stop()
-                                           f.DialogResult = DialogResult.Cancel
                                            Exit For
                                        End If
                                    Next
