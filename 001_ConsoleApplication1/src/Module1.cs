@@ -1,6 +1,5 @@
 using System.Diagnostics;
 using System.IO;
-using Microsoft.VisualBasic.CompilerServices;
 using Microsoft.Win32;
 
 namespace ConsoleApplication1
@@ -13,7 +12,7 @@ namespace ConsoleApplication1
         [System.STAThread()]
         public static void Main()
         {
-            int pid = 0;
+            int count = 0;
             RegistryKey rk;
             try
             {
@@ -39,10 +38,10 @@ namespace ConsoleApplication1
                         {
                             // Each line is path, "$#", then process ID, e.g.
                             // "C:\Apps\a.exe$#1234".
-                            outputFile.WriteLine((fileName + ("$#" + Conversions.ToString(process.Id))));
-                            pid = (pid + 1);
+                            outputFile.WriteLine(fileName + "$#" + process.Id);
+                            count++;
                             // Rewritten after every listed program, so it holds the count so far.
-                            rk.SetValue("pcount", pid.ToString());
+                            rk.SetValue("pcount", count.ToString());
                         }
                     }
                 }
