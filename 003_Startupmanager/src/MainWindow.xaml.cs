@@ -24,7 +24,6 @@ namespace Startupmanager
     /// </summary>
     public partial class MainWindow : Window
     {
-        private int i = 0;
         public class StartUpProgram
         {
             private string name;
@@ -56,16 +55,14 @@ namespace Startupmanager
         /// </summary>
         private DataTable dt = new DataTable();
         private const string runKey = @"SOFTWARE\Microsoft\Windows\CurrentVersion\Run";
-        private const string runKey1 = @"SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce";
+        private const string runOnceKey = @"SOFTWARE\Microsoft\Windows\CurrentVersion\RunOnce";
         private System.Windows.Controls.Image img;
-        private System.Windows.Media.Imaging.BitmapImage imag;
         DataSet act = new DataSet();
         /// <summary>
         /// This is the activation and use-count record read and rewritten on each removal, kept
         /// next to the executable.
         /// </summary>
         private string fileact = AppDomain.CurrentDomain.BaseDirectory + "Popup_sys.xml";
-        static string dat = "";
         public MainWindow()
         {
             
@@ -80,7 +77,7 @@ namespace Startupmanager
             
             buttonRemove.IsEnabled = true;
             buttonUninstall.IsEnabled = true;
-            GetStartup1();
+            GetStartup();
              
         }
         private void title_MouseLeftButtonDown(object sender, MouseButtonEventArgs e)
@@ -103,20 +100,18 @@ namespace Startupmanager
 
         public void Refresh_click(object sender, EventArgs e)
         {
-            GetStartup1();
+            GetStartup();
         }
 
         public static ImageSource GetIcon(string fileName)
         {
             try
             {
-                string str = fileName;
                 // A quoted command line splits into the quoted path at index 1. For example,
                 // "\"C:\App\x.exe\" /min" gives ["", "C:\App\x.exe", " /min"]. An unquoted string
                 // stays whole at index 0.
-                string[] paths = str.Split(new Char[] { '"' });
-                int test = paths.Count();
-                if (test > 1)
+                string[] paths = fileName.Split(new Char[] { '"' });
+                if (paths.Length > 1)
                     fileName = paths[1];
                 else
                     fileName = paths[0];
@@ -153,22 +148,20 @@ namespace Startupmanager
             }
         }
 
-        public void GetStartup1()
+        public void GetStartup()
         {
             img = new System.Windows.Controls.Image();
-            System.Windows.Media.Imaging.BitmapImage imag = new System.Windows.Media.Imaging.BitmapImage();
 
             // The rows are cleared so Refresh and the reload after removal do not list entries
             // twice.
             dt.Rows.Clear();
 
-            RegistryKey rk = Registry.CurrentUser.OpenSubKey(runKey, true);
-            string[] names = rk.GetValueNames();
+            RegistryKey userRun = Registry.CurrentUser.OpenSubKey(runKey, true);
+            string[] names = userRun.GetValueNames();
             for (int i = 0; i < names.Length; i++)
             {
-                string sValueName = names[i]; // Value Name - App Name       
-                string name = sValueName;
-                string value = rk.GetValue(sValueName) as string; // to get the value of the key.
+                string name = names[i]; // Value Name - App Name       
+                string value = userRun.GetValue(name) as string; // to get the value of the key.
 
                 if (!string.IsNullOrEmpty(value))
                 {
@@ -203,14 +196,13 @@ namespace Startupmanager
                 }
 
             }
-            rk.Close();
-            RegistryKey rk1 = Registry.CurrentUser.OpenSubKey(runKey1, true);
-            names = rk1.GetValueNames();
+            userRun.Close();
+            RegistryKey userRunOnce = Registry.CurrentUser.OpenSubKey(runOnceKey, true);
+            names = userRunOnce.GetValueNames();
             for (int i = 0; i < names.Length; i++)
             {
-                string sValueName = names[i]; // Value Name - App Name       
-                string name = sValueName;
-                string value = rk1.GetValue(sValueName) as string; // to get the value of the key.
+                string name = names[i]; // Value Name - App Name       
+                string value = userRunOnce.GetValue(name) as string; // to get the value of the key.
 
                 if (!string.IsNullOrEmpty(value))
                 {
@@ -235,16 +227,15 @@ namespace Startupmanager
                 }
 
             }
-            rk1.Close();
+            userRunOnce.Close();
             // HKLM entries are added after both HKCU keys. The list order is HKCU Run, HKCU
             // RunOnce, HKLM Run, HKLM RunOnce, the per-user folder, then the common folder.
-            RegistryKey rk2 = Registry.LocalMachine.OpenSubKey(runKey, true);
-            names = rk2.GetValueNames();
+            RegistryKey machineRun = Registry.LocalMachine.OpenSubKey(runKey, true);
+            names = machineRun.GetValueNames();
             for (int i = 0; i < names.Length; i++)
             {
-                string sValueName = names[i]; // Value Name - App Name       
-                string name = sValueName;
-                string value = rk2.GetValue(sValueName) as string;
+                string name = names[i]; // Value Name - App Name       
+                string value = machineRun.GetValue(name) as string;
                 if (!string.IsNullOrEmpty(value))
                 {
                     string sFileName = "";
@@ -270,14 +261,13 @@ namespace Startupmanager
                         total.Text = "Total Programs: " + dt.Rows.Count;
                 }
             }
-            rk2.Close();
-            RegistryKey rk3 = Registry.LocalMachine.OpenSubKey(runKey1, true);
-            names = rk3.GetValueNames();
+            machineRun.Close();
+            RegistryKey machineRunOnce = Registry.LocalMachine.OpenSubKey(runOnceKey, true);
+            names = machineRunOnce.GetValueNames();
             for (int i = 0; i < names.Length; i++)
             {
-                string sValueName = names[i]; // Value Name - App Name       
-                string name = sValueName;
-                string value = rk3.GetValue(sValueName) as string; // to get the value of the key.
+                string name = names[i]; // Value Name - App Name       
+                string value = machineRunOnce.GetValue(name) as string; // to get the value of the key.
                 if (!string.IsNullOrEmpty(value))
                 {
                     string sFileName = "";
@@ -303,7 +293,7 @@ namespace Startupmanager
                         total.Text = "Total Programs: " + dt.Rows.Count;
                 }
             }
-            rk3.Close();
+            machineRunOnce.Close();
 
             AddStartupFolder(Utils.GetSpecialFolderPath(Utils.CSIDL.CSIDL_STARTUP));
             AddStartupFolder(Utils.GetSpecialFolderPath(Utils.CSIDL.CSIDL_COMMON_STARTUP));
@@ -457,16 +447,16 @@ namespace Startupmanager
 
         private void userguide_click(object sender, EventArgs e)
         {
-            UserGuide test = new UserGuide();
-            test.Owner = this;
-            test.Show();
+            UserGuide guide = new UserGuide();
+            guide.Owner = this;
+            guide.Show();
         }
 
         private void open_click(object sender, EventArgs e)
         {
-            AddNew test = new AddNew();
-            test.Owner = this;
-            test.Show();
+            AddNew addNew = new AddNew();
+            addNew.Owner = this;
+            addNew.Show();
         }
 
         public void DeleteStartupFolderShortcuts(string targetExeName)
@@ -475,8 +465,6 @@ namespace Startupmanager
             {
                 // The per-user Startup folder is tried first. The common folder is checked only
                 // when the file is not in the per-user one, so at most one file is deleted.
-                string alternatepath = Environment.GetFolderPath(Environment.SpecialFolder.Startup).Trim()
-                    + @"\" + targetExeName;
                 if (File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.Startup).Trim()
                     + @"\" + targetExeName))
                 {
@@ -496,119 +484,118 @@ namespace Startupmanager
 
         public void RemoveStartUp()
         {
-            RegistryKey rk = Registry.LocalMachine.OpenSubKey(runKey);
-            RegistryKey rk1;
-            RegistryKey rk3;
-            RegistryKey rk4 = Registry.CurrentUser.OpenSubKey(runKey);
-            rk.Close();
-            rk4.Close();
+            RegistryKey machineRun = Registry.LocalMachine.OpenSubKey(runKey);
+            RegistryKey machineRunOnce;
+            RegistryKey userRunOnce;
+            RegistryKey userRun = Registry.CurrentUser.OpenSubKey(runKey);
+            machineRun.Close();
+            userRun.Close();
 
             if (listViewProgs1.SelectedItems.Count > 0)
             {
                 for (int i = 0; i < listViewProgs1.SelectedItems.Count; i++)
                 {
-                    // Row[1] and Row[2] depend on the column order set in the constructor.
+                    // Row[1] depends on the column order set in the constructor.
                     DataRowView dr = (DataRowView)listViewProgs1.SelectedItems[i];
                     // The Name column is matched with an exact, case-sensitive comparison against
                     // the value names of all four run keys. The same name is also tried as a file
                     // in the startup folders. For folder entries it is the shortcut's file name
                     // with ".lnk", so that delete can hit.
-                    s = dr.Row[1].ToString();
-                    string path = dr.Row[2].ToString();
+                    selectedName = dr.Row[1].ToString();
                     // The keys are reopened writable for each selected item because each loop
                     // below closes its key.
-                    rk = Registry.LocalMachine.OpenSubKey(runKey, true);
-                    rk1 = Registry.LocalMachine.OpenSubKey(runKey1, true);
-                    rk4 = Registry.CurrentUser.OpenSubKey(runKey, true);
-                    rk3 = Registry.CurrentUser.OpenSubKey(runKey1, true);
-                    string[] names = rk.GetValueNames();
+                    machineRun = Registry.LocalMachine.OpenSubKey(runKey, true);
+                    machineRunOnce = Registry.LocalMachine.OpenSubKey(runOnceKey, true);
+                    userRun = Registry.CurrentUser.OpenSubKey(runKey, true);
+                    userRunOnce = Registry.CurrentUser.OpenSubKey(runOnceKey, true);
+                    string[] names = machineRun.GetValueNames();
                     for (int j = 0; j < names.Length; j++)
                     {
                         string name = names[j];
-                        if (name == s)
+                        if (name == selectedName)
                         {
                             // The value is deleted first. Any failure of the subkey deletes that
                             // follow is ignored.
-                            rk.DeleteValue(s);
+                            machineRun.DeleteValue(selectedName);
                             try
                             {
-                                rk.DeleteSubKeyTree(s);
+                                machineRun.DeleteSubKeyTree(selectedName);
                             }
                             catch { }
                             try
                             {
-                                rk.DeleteSubKey(s);
+                                machineRun.DeleteSubKey(selectedName);
                             }
                             catch { }
                         }
                     }
-                    rk.Close();
-                    names = rk4.GetValueNames();
+                    machineRun.Close();
+                    names = userRun.GetValueNames();
                     for (int j = 0; j < names.Length; j++)
                     {
                         string name = names[j];
-                        if (name == s)
+                        if (name == selectedName)
                         {
-                            rk4.DeleteValue(s);
+                            userRun.DeleteValue(selectedName);
                             try
                             {
-                                rk4.DeleteSubKeyTree(s);
+                                userRun.DeleteSubKeyTree(selectedName);
                             }
                             catch { }
                             try
                             {
-                                rk4.DeleteSubKey(s);
+                                userRun.DeleteSubKey(selectedName);
                             }
                             catch { }
                         }
                     }
-                    rk4.Close();
+                    userRun.Close();
 
 
-                    names = rk1.GetValueNames();
+                    names = machineRunOnce.GetValueNames();
                     for (int j = 0; j < names.Length; j++)
                     {
                         string name = names[j];
-                        if (name == s)
+                        if (name == selectedName)
                         {
-                            rk1.DeleteValue(s);
+                            machineRunOnce.DeleteValue(selectedName);
                             try
                             {
-                                rk1.DeleteSubKeyTree(s);
+                                machineRunOnce.DeleteSubKeyTree(selectedName);
                             }
                             catch { }
                             try
                             {
-                                rk1.DeleteSubKey(s);
+                                machineRunOnce.DeleteSubKey(selectedName);
                             }
                             catch { }
                         }
                     }
-                    rk1.Close();
+                    machineRunOnce.Close();
 
-                    names = rk3.GetValueNames();
+                    names = userRunOnce.GetValueNames();
                     for (int j = 0; j < names.Length; j++)
                     {
                         string name = names[j];
-                        if (name == s)
+                        if (name == selectedName)
                         {
-                            rk3.DeleteValue(s);
+                            userRunOnce.DeleteValue(selectedName);
                             try
                             {
-                                rk3.DeleteSubKeyTree(s);
+                                userRunOnce.DeleteSubKeyTree(selectedName);
                             }
                             catch { }
                             try
                             {
-                                rk3.DeleteSubKey(s);
+                                userRunOnce.DeleteSubKey(selectedName);
                             }
                             catch { }
                         }
                     }
-                    rk3.Close();
+                    userRunOnce.Close();
                     try
                     {
-                        DeleteStartupFolderShortcuts(s);
+                        DeleteStartupFolderShortcuts(selectedName);
                     }
                     catch { }
 
@@ -634,13 +621,13 @@ namespace Startupmanager
                 // The rows are emptied so the next ReadXml in Remove_click starts from an empty
                 // table.
                 act.Tables[0].Rows.Clear();
-                GetStartup1();
+                GetStartup();
                 WPFMessageBox.MessageBox.ShowInformation("Startup Item has been removed successfully","",false,MessageBoxOptions.None);
             }
         }
 
         int us = 0;
-        string s = "";
+        string selectedName = "";
         private void Remove_click(object sender, EventArgs e)
         {
             try
