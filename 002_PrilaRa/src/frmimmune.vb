@@ -61,8 +61,7 @@ Public Class frmimmune
         Else
             If Immunity.CheckForImmunity(cbodrv.Text) = True Then
                 Try
-                    Dim za As String = cbodrv.Text
-                    If Immunity.CancelImmunization(za) = True Then
+                    If Immunity.CancelImmunization(cbodrv.Text) = True Then
                         MsgBox("De-Immunization Successful!", MsgBoxStyle.Information, "Success!")
                     Else
                         MsgBox("Cannot De-Immunize the drive" & vbNewLine & "It might be vaccinated by other drive vaccination software", MsgBoxStyle.Exclamation, "Cancel Immunity Failed!")

@@ -58,7 +58,7 @@ Public Class frmmain
                 End If
             End If
             jLog("Attaching to Windows System...", False)
-            x1.AssignHandle(Me.Handle) ' register as a receiver for windows messages
+            WindowSubclass.AssignHandle(Me.Handle) ' register as a receiver for windows messages
             Tray.Icon = Me.Icon
             ' These match the menu's defaults: protection is checked and device notification is
             ' unchecked.

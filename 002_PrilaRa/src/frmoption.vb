@@ -22,7 +22,7 @@ Public Class frmoption
             .UnHide = cUnhide
             .Immunity = cImmunity
             .LogData = wLog
-            .Action = (Val(cAction))
+            .Action = cAction
             .LogPath = txtpath.Text
             .ForceAction = ForceAction
             .MaxFileSize = tbfilesize.Value
@@ -228,7 +228,7 @@ errout:
 
 
     Private Sub cmdadd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdadd.Click
-        Dim FileHash As String
+        Dim FileName As String
         OpenFileDialog1.InitialDirectory = WinDrive()
         OpenFileDialog1.Multiselect = False
         OpenFileDialog1.CheckFileExists = True
@@ -254,14 +254,14 @@ errout:
             Exit Sub
         End If
 
-        FileHash = GetFileName(OpenFileDialog1.FileName)
-        Dim filehashes As String = GetMD5(OpenFileDialog1.FileName)
+        FileName = GetFileName(OpenFileDialog1.FileName)
+        Dim FileHash As String = GetMD5(OpenFileDialog1.FileName)
 
-        If FileHash.Length = 0 Then
+        If FileName.Length = 0 Then
             Exit Sub
         End If
-        lstexcept.Items.Add(FileHash)
-        lsthash.Items.Add(filehashes)
+        lstexcept.Items.Add(FileName)
+        lsthash.Items.Add(FileHash)
 
     End Sub
 

@@ -11,7 +11,7 @@ Imports System.ComponentModel
 ''' drive, and lists of suspicious and hidden paths.
 ''' </summary>
 Module modMain
-    Public WithEvents x1 As New SubclassHWND
+    Public WithEvents WindowSubclass As New SubclassHWND
     Public cAuto As Boolean
     Public cUnhide As Boolean
     Public cImmunity As Boolean
@@ -407,7 +407,6 @@ Module modMain
     ''' The decision is by extension alone; GetExtension already lowers the case.
     ''' </summary>
     Function IsExecutable(ByVal path As String) As Boolean
-        Dim drive As String = Mid(path, 1, 1) & ":\"
         Dim Ext As String = GetExtension(path)
         If Ext = "exe" Then Return True
         If Ext = "scr" Then Return True
@@ -769,13 +768,12 @@ a:
     ''' first non-executable sibling decides, and the result is False when none qualifies.
     ''' </summary>
     Function DuplicateFile(ByVal s1 As String) As Boolean
-        Dim str1 As String = s1
         Dim drive As String = sLeft(s1, 1) & ":\"
         jLog("Look for duplicated filenames...")
         Dim nx As String
         Dim fn As String = GetFileName(sLeft(s1, s1.Length - GetExtensionLength(s1) - 1))
         For Each nx In My.Computer.FileSystem.GetFiles(drive, FileIO.SearchOption.SearchTopLevelOnly, fn & ".*")
-            If LCase(nx) <> LCase(str1) Then
+            If LCase(nx) <> LCase(s1) Then
                 'Same destination name, different file
                 Dim a1 As String = fn
                 Dim a2 As String = GetFileName(sLeft(nx, nx.Length - GetExtensionLength(nx) - 1))
@@ -794,11 +792,11 @@ a:
                         End If
 
                         'Check file icon
-                        Dim ext As String = LCase(GetExtension(str1))
+                        Dim ext As String = LCase(GetExtension(s1))
                         If ext = "lnk" Then
                             Return True ' Suspected as icon spoofing
                         ElseIf ext = "exe" Or ext = "scr" Then
-                            If SameIcon(str1, nx, 60) = True Then Return True
+                            If SameIcon(s1, nx, 60) = True Then Return True
                             Return False
                         Else
                             Return False
@@ -827,9 +825,7 @@ a:
     ''' Any "://" counts, whatever the scheme.
     ''' </summary>
     Function IsURL(ByVal path As String) As Boolean
-        Dim isurl1 As Long
-        isurl1 = InStr(path, "://")
-        If isurl1 <> 0 Then
+        If InStr(path, "://") <> 0 Then
             Return True
         Else
             Return False
@@ -1338,10 +1334,9 @@ a:
     ''' Scaled to 16x16 so that two executables' icons compare at the same size.
     ''' </summary>
     Public Function ExtractIcon(ByVal iPath As String) As System.Drawing.Bitmap
-        Dim ipaths As System.Drawing.Icon
-        Dim ptr As New IntPtr
-        ipaths = System.Drawing.Icon.ExtractAssociatedIcon(iPath)
-        Return ipaths.ToBitmap.GetThumbnailImage(16, 16, Nothing, ptr)
+        Dim fileIcon As System.Drawing.Icon
+        fileIcon = System.Drawing.Icon.ExtractAssociatedIcon(iPath)
+        Return fileIcon.ToBitmap.GetThumbnailImage(16, 16, Nothing, IntPtr.Zero)
     End Function
     ''' <summary>
     ''' The first matching rule adds the file and stops. The order is: a .scr under ForceAction, a
@@ -1349,7 +1344,6 @@ a:
     ''' same-name sibling. A matching sibling is also queued for unhiding when it is hidden.
     ''' </summary>
     Sub AnalyzeFile(ByVal iPath As String, ByRef iFiles As Collection)
-        Dim drive As String = Left(iPath, 3)
         Dim ext As String = GetExtension(iPath).ToLower
         If ext = "scr" Then
             If ForceAction = True Then
