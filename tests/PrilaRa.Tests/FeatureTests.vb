@@ -3,9 +3,9 @@ Imports Microsoft.Win32
 Imports PrilaRa
 
 ''' <summary>
-''' One test a job, through the program's own forms and modules as frmmain joins them.
+''' One test for each feature, through the program's own forms and modules as frmmain joins them.
 ''' </summary>
-Public Class JobTests
+Public Class FeatureTests
     Implements IDisposable
 
     Private Shared ReadOnly DeviceRemoved As Message = Message.Create(IntPtr.Zero, &H219, New IntPtr(&H8004), IntPtr.Zero)

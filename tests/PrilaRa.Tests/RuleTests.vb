@@ -2,7 +2,7 @@ Imports Microsoft.Win32
 Imports PrilaRa
 
 ''' <summary>
-''' The rules the jobs rest on, grouped.
+''' The rules the features rest on, grouped.
 ''' </summary>
 Public Class RuleTests
     <Fact>
