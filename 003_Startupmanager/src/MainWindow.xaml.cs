@@ -176,7 +176,7 @@ namespace Startupmanager
                         sFileName = value;
                     else
                         if (!Utils.ExtractArguments(value, out sFileName, out sArguments))
-                            if (!Utils.ExtractArguments2(value, out sFileName, out sArguments))
+                            if (!Utils.ExtractUnquotedArguments(value, out sFileName, out sArguments))
                                 sFileName = value;
                     img.Source = GetIcon(sFileName);
                     if (img.Source == null)
@@ -214,7 +214,7 @@ namespace Startupmanager
                         sFileName = value;
                     else
                         if (!Utils.ExtractArguments(value, out sFileName, out sArguments))
-                            if (!Utils.ExtractArguments2(value, out sFileName, out sArguments))
+                            if (!Utils.ExtractUnquotedArguments(value, out sFileName, out sArguments))
                                 sFileName = value;
                     img.Source = GetIcon(sFileName);
                     if (img.Source == null)
@@ -245,7 +245,7 @@ namespace Startupmanager
                         sFileName = value;
                     else
                         if (!Utils.ExtractArguments(value, out sFileName, out sArguments))
-                            if (!Utils.ExtractArguments2(value, out sFileName, out sArguments))
+                            if (!Utils.ExtractUnquotedArguments(value, out sFileName, out sArguments))
                                 sFileName = value;
                     img.Source = GetIcon(sFileName);
                     try
@@ -277,7 +277,7 @@ namespace Startupmanager
                         sFileName = value;
                     else
                         if (!Utils.ExtractArguments(value, out sFileName, out sArguments))
-                            if (!Utils.ExtractArguments2(value, out sFileName, out sArguments))
+                            if (!Utils.ExtractUnquotedArguments(value, out sFileName, out sArguments))
                                 sFileName = value;
                     img.Source = GetIcon(sFileName);
                     try

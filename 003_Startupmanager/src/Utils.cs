@@ -47,7 +47,7 @@ namespace Startupmanager
         /// "C:\Program Files\App\x.exe /min" gives C:\Program Files\App\x.exe and /min. False when
         /// no such file is found.
         /// </summary>
-        public static bool ExtractArguments2(string value, out string file, out string arguments)
+        public static bool ExtractUnquotedArguments(string value, out string file, out string arguments)
         {
             file = "";
             arguments = "";

@@ -17,7 +17,7 @@ public class UtilsTests
     }
 
     [Fact]
-    public void ExtractArguments2CutsAnUnquotedValueAfterAnExistingProgram()
+    public void ExtractUnquotedArgumentsCutsTheValueAfterAnExistingProgram()
     {
         string dir = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"), "My App");
         Directory.CreateDirectory(dir);
@@ -25,14 +25,14 @@ public class UtilsTests
         File.WriteAllText(program, "");
         string file, arguments;
 
-        Assert.True(Utils.ExtractArguments2(program + " /min -x", out file, out arguments));
+        Assert.True(Utils.ExtractUnquotedArguments(program + " /min -x", out file, out arguments));
         Assert.Equal(program, file);
         Assert.Equal("/min -x", arguments);
 
-        Assert.True(Utils.ExtractArguments2(Path.Combine(dir, "app") + " /min", out file, out arguments));
+        Assert.True(Utils.ExtractUnquotedArguments(Path.Combine(dir, "app") + " /min", out file, out arguments));
         Assert.Equal(program, file);
 
-        Assert.False(Utils.ExtractArguments2(Path.Combine(dir, "other.exe") + " /min", out file, out arguments));
-        Assert.False(Utils.ExtractArguments2(program, out file, out arguments));
+        Assert.False(Utils.ExtractUnquotedArguments(Path.Combine(dir, "other.exe") + " /min", out file, out arguments));
+        Assert.False(Utils.ExtractUnquotedArguments(program, out file, out arguments));
     }
 }
